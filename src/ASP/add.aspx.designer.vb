@@ -9,39 +9,11 @@ Imports System.Web.UI.WebControls
 Namespace ASP
     Public Class admin_passwordresetportal_addomains_add_aspx
         Inherits Global.admin_passwordresetportal_addomains_add
+        Implements Global.System.Web.SessionState.IRequiresSessionState
 
         Private Shared _initialized As Boolean
         Private Shared _fileDependencies As Object
 
-        Protected WithEvents form1 As Global.System.Web.UI.HtmlControls.HtmlForm
-        Protected WithEvents Head1 As Global.System.Web.UI.HtmlControls.HtmlHead
-        Protected WithEvents litHead As Global.System.Web.UI.WebControls.Literal
-        Protected WithEvents Image2 As Global.System.Web.UI.WebControls.Image
-        Protected WithEvents Label5 As Global.System.Web.UI.WebControls.Label
-        Protected WithEvents ADDomainNetBIOS As Global.System.Web.UI.WebControls.TextBox
-        Protected WithEvents Label7 As Global.System.Web.UI.WebControls.Label
-        Protected WithEvents Label2 As Global.System.Web.UI.WebControls.Label
-        Protected WithEvents FQDN As Global.System.Web.UI.WebControls.TextBox
-        Protected WithEvents Label9 As Global.System.Web.UI.WebControls.Label
-        Protected WithEvents Label10 As Global.System.Web.UI.WebControls.Label
-        Protected WithEvents DomainLabel As Global.System.Web.UI.WebControls.TextBox
-        Protected WithEvents Label11 As Global.System.Web.UI.WebControls.Label
-        Protected WithEvents Label17 As Global.System.Web.UI.WebControls.Label
-        Protected WithEvents DomainControllerFQDN As Global.System.Web.UI.WebControls.TextBox
-        Protected WithEvents Label18 As Global.System.Web.UI.WebControls.Label
-        Protected WithEvents Label1 As Global.System.Web.UI.WebControls.Label
-        Protected WithEvents ADDomainLDAP As Global.System.Web.UI.WebControls.TextBox
-        Protected WithEvents Label8 As Global.System.Web.UI.WebControls.Label
-        Protected WithEvents Label6 As Global.System.Web.UI.WebControls.Label
-        Protected WithEvents Label3 As Global.System.Web.UI.WebControls.Label
-        Protected WithEvents DomainControllers As Global.System.Web.UI.WebControls.TextBox
-        Protected WithEvents Label4 As Global.System.Web.UI.WebControls.Label
-        Protected WithEvents SaveButton As Global.System.Web.UI.WebControls.LinkButton
-        Protected WithEvents CancelButton As Global.System.Web.UI.WebControls.LinkButton
-        Protected WithEvents RequiredFieldValidator1 As Global.System.Web.UI.WebControls.RequiredFieldValidator
-        Protected WithEvents RequiredFieldValidator2 As Global.System.Web.UI.WebControls.RequiredFieldValidator
-        Protected WithEvents RequiredFieldValidator3 As Global.System.Web.UI.WebControls.RequiredFieldValidator
-        Protected WithEvents ValidationSummary1 As Global.System.Web.UI.WebControls.ValidationSummary
 
         Public Sub New()
             Me.AppRelativeVirtualPath = "~/admin/passwordresetportal/addomains/add.aspx"
