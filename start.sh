@@ -28,8 +28,8 @@ if [ ! -f run/dc.pfx ]; then
   openssl req -x509 -newkey rsa:2048 -nodes -days 3650 -subj /CN=localhost -addext subjectAltName=DNS:localhost \
     -keyout run/dc.key -out run/dc.pem 2>/dev/null
   openssl pkcs12 -export -legacy -in run/dc.pem -inkey run/dc.key -out run/dc.pfx -passout pass:
-  cert-sync --quiet --user run/dc.pem
 fi
+cert-sync --quiet --user run/dc.pem
 
 stop() { if [ -f "run/$1.pid" ]; then kill "$(cat "run/$1.pid")" 2>/dev/null || true; rm -f "run/$1.pid"; fi; }
 stop dc; stop fastcgi; stop nginx
