@@ -25,7 +25,7 @@ fi
 
 # The domain controller's certificate: Mono reads only legacy PFX files, and trusts what cert-sync adds.
 if [ ! -f run/dc.pfx ]; then
-  openssl req -x509 -newkey rsa:2048 -nodes -days 3650 -subj /CN=localhost -addext subjectAltName=DNS:localhost \
+  openssl req -x509 -newkey rsa:2048 -nodes -days 3650 -subj "/CN=localhost/OU=$(openssl rand -hex 8)" -addext subjectAltName=DNS:localhost \
     -keyout run/dc.key -out run/dc.pem 2>/dev/null
   openssl pkcs12 -export -legacy -in run/dc.pem -inkey run/dc.key -out run/dc.pfx -passout pass:
 fi
