@@ -58,7 +58,7 @@ Namespace ASP
             Dim scriptManager As New Telerik.Web.UI.RadScriptManager()
             RadScriptManager1 = scriptManager
             scriptManager.ID = "RadScriptManager1"
-            DirectCast(scriptManager, Global.System.Web.UI.ScriptManager).AsyncPostBackTimeout = 3600
+            scriptManager.AsyncPostBackTimeout = 3600
             Return scriptManager
         End Function
 
@@ -85,19 +85,19 @@ Namespace ASP
             tabStrip.ApplyStyleSheetSkin(Me)
             tabStrip.ID = "RadTabStrip1"
             tabStrip.Orientation = Telerik.Web.UI.TabStripOrientation.HorizontalTop
-            DirectCast(tabStrip, Telerik.Web.UI.RadDataBoundControl).Width = New Unit(697, UnitType.Pixel)
+            tabStrip.Width = New Unit(697, UnitType.Pixel)
             tabStrip.SelectedIndex = 0
             tabStrip.MultiPageID = "RadMultiPage1"
-            DirectCast(tabStrip, Telerik.Web.UI.RadDataBoundControl).Skin = "Metro"
+            tabStrip.Skin = "Metro"
             tabStrip.CausesValidation = False
 
             Dim detailsTab As New Telerik.Web.UI.RadTab()
-            DirectCast(detailsTab, Control).ApplyStyleSheetSkin(Me)
+            detailsTab.ApplyStyleSheetSkin(Me)
             detailsTab.Text = "Active Directory Details"
             tabStrip.Tabs.Add(detailsTab)
 
             Dim eventLogTab As New Telerik.Web.UI.RadTab()
-            DirectCast(eventLogTab, Control).ApplyStyleSheetSkin(Me)
+            eventLogTab.ApplyStyleSheetSkin(Me)
             eventLogTab.Text = "Event Log Monitoring"
             tabStrip.Tabs.Add(eventLogTab)
             Return tabStrip
@@ -254,8 +254,8 @@ Namespace ASP
             PrivilegedAccountRead = accountCombo
             accountCombo.ApplyStyleSheetSkin(Me)
             accountCombo.ID = "PrivilegedAccountRead"
-            DirectCast(accountCombo, Telerik.Web.UI.RadDataBoundControl).Skin = "Metro"
-            DirectCast(accountCombo, Telerik.Web.UI.RadDataBoundControl).Width = New Unit(430, UnitType.Pixel)
+            accountCombo.Skin = "Metro"
+            accountCombo.Width = New Unit(430, UnitType.Pixel)
             accountCombo.MaxHeight = New Unit(300, UnitType.Pixel)
             accountCombo.DropDownWidth = New Unit(430, UnitType.Pixel)
             accountCombo.NoWrap = True
@@ -304,8 +304,8 @@ Namespace ASP
             EventLogPrivilegedAccount = accountCombo
             accountCombo.ApplyStyleSheetSkin(Me)
             accountCombo.ID = "EventLogPrivilegedAccount"
-            DirectCast(accountCombo, Telerik.Web.UI.RadDataBoundControl).Skin = "Metro"
-            DirectCast(accountCombo, Telerik.Web.UI.RadDataBoundControl).Width = New Unit(430, UnitType.Pixel)
+            accountCombo.Skin = "Metro"
+            accountCombo.Width = New Unit(430, UnitType.Pixel)
             accountCombo.MaxHeight = New Unit(300, UnitType.Pixel)
             accountCombo.DropDownWidth = New Unit(430, UnitType.Pixel)
             accountCombo.NoWrap = True
@@ -321,8 +321,8 @@ Namespace ASP
             multiPage.ApplyStyleSheetSkin(Me)
             multiPage.ID = "RadMultiPage1"
             multiPage.SelectedIndex = 0
-            DirectCast(multiPage, Telerik.Web.UI.RadWebControl).Width = New Unit(695, UnitType.Pixel)
-            DirectCast(multiPage, Telerik.Web.UI.RadWebControl).CssClass = "multiPage"
+            multiPage.Width = New Unit(695, UnitType.Pixel)
+            multiPage.CssClass = "multiPage"
 
             Dim parser As IParserAccessor = multiPage
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbCrLf & "        <!-- Beginning of Active Directory Details Tab -->" & vbCrLf & "        "))
