@@ -89,7 +89,7 @@ Partial Class admin_passwordresetportal_addomains_add
         Dim userName As String
         Dim domain As String
         Dim password As Security.SecureString
-        Dim username_password As String
+        Dim domainUserName As String
 
         Try
             server = ""
@@ -104,12 +104,12 @@ Partial Class admin_passwordresetportal_addomains_add
 
             ' Get privileged Account details here so we can use them to test with
             password = Nothing
-            username_password = ""
+            domainUserName = ""
 
             Dim dt As DataTable = PasswordResetPortal.PrivilegedAccount.QueryPrivilegedAccount(PrivilegedAccountRead.SelectedValue, "")
             ' If several rows come back, the last row's credentials are used.
             For Each dr As DataRow In dt.Rows
-                username_password = dr("UserName").ToString()
+                domainUserName = dr("UserName").ToString()
                 password = Passwordstate.Common.ConvertToSecureString(dr("Password"))
             Next
 
@@ -118,7 +118,7 @@ Partial Class admin_passwordresetportal_addomains_add
                 connection.SessionOptions.SecureSocketLayer = True
                 connection.AuthType = System.DirectoryServices.Protocols.AuthType.Negotiate
 
-                Dim accountParts As String() = username_password.ToString().Split("\"c)
+                Dim accountParts As String() = domainUserName.Split("\"c)
                 domain = accountParts(0)
                 userName = accountParts(1)
                 Dim ident As New Net.NetworkCredential(userName, password, domain)
