@@ -1,4 +1,4 @@
-' The jobs of add.aspx, through the site that start.sh serves (nginx, Mono's fastcgi server,
+' Tests of add.aspx through the site that start.sh serves (nginx, Mono's fastcgi server,
 ' PostgreSQL, the stand-ins in stubs/). Each test starts with no stored domain.
 Public Class AddDomainPageTests
 
